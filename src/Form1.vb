@@ -1,0 +1,402 @@
+Imports System.Text
+Imports System.ComponentModel.BackgroundWorker
+Imports System.IO
+Imports System.Drawing.SystemBrushes
+
+Public Class Form1
+
+
+    ''' <summary>
+    ''' Only sinki gets True here; open_pass and save_pass start as Nothing, and every field without
+    ''' a type is an Object.
+    ''' </summary>
+    Public open_pass, save_pass, sinki = True
+    Public default_title = "Ma Memo Texter"
+    Public txtChanged = False
+    Public opened = False
+    Public saved_file
+
+
+    Private Sub file_open()
+        If txtChanged = False Then
+
+        Else
+            ' With unsaved changes, only a notice is shown and the open is abandoned; nothing is
+            ' saved here.
+            MessageBox.Show("ファイルの内容が変更されています。保存しますか？", "質問")
+            Exit Sub
+        End If
+        Dim kyokasi_o As New OpenFileDialog()
+
+
+        kyokasi_o.InitialDirectory = ""
+
+
+        kyokasi_o.Filter = "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
+
+
+        kyokasi_o.FilterIndex = 1
+
+
+        kyokasi_o.Title = "メモを開く"
+
+
+        kyokasi_o.RestoreDirectory = True
+
+
+        If kyokasi_o.ShowDialog() = DialogResult.OK Then
+
+            ' Files are read and written in Shift-JIS, so a memo is saved back in the encoding it
+            ' was read in.
+            Dim sw As New StreamReader(kyokasi_o.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
+
+            TextBox1.Text = sw.ReadToEnd()
+
+            sw.Close()
+
+
+            opened = True
+
+
+            Me.Text = default_title + " - " + kyokasi_o.SafeFileName
+
+            ' Assigning TextBox1.Text raises TextChanged, which sets this flag and appends "*", so
+            ' the flag must be cleared after the load, and the title set at 58 drops that "*".
+            txtChanged = False
+
+            sinki = False
+
+            open_pass = kyokasi_o.FileName
+            ' Cleared so the next save writes to the opened file, not to an earlier save_pass.
+            saved_file = False
+            Me.Text = Me.Text + ""
+
+        Else
+            Return
+        End If
+    End Sub
+
+    Private Sub sinki_file()
+        If txtChanged = True Then
+            ' Button2 is the default, so pressing Enter keeps the current text.
+            If MessageBox.Show("内容が変更されています。続行しますか？", _
+                             "確認", MessageBoxButtons.YesNo, _
+                             MessageBoxIcon.Question, _
+                             MessageBoxDefaultButton.Button2) = _
+                             DialogResult.Yes Then
+
+                Me.Text = default_title + " - " + "無題メモ"
+
+                TextBox1.Text = ""
+
+                txtChanged = False
+
+                sinki = True
+                Me.Text = Me.Text + ""
+                Exit Sub
+                '新規作成を選択した場合のルーチン
+
+            Else
+                Exit Sub
+            End If
+            '確認対話Yes以外の選択がされた場合のルーチン()
+        Else
+
+            Me.Text = default_title + " - " + "無題メモ"
+
+            TextBox1.Text = ""
+
+            txtChanged = False
+
+            sinki = True
+            Exit Sub
+        End If
+        '変更されていない場合のルーチン()
+    End Sub
+    Public Sub file_save()
+        Dim kyokasi_s As New SaveFileDialog()
+
+        ' opened False means nothing has a path yet, so the name is asked for; opened True with
+        ' sinki False writes back to save_pass if saved_file is True, else to open_pass.
+        If opened = True Then
+
+
+            If sinki = False Then
+
+
+                If saved_file = True Then
+                    Dim sw_s As New StreamWriter(save_pass, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw_s.Write(TextBox1.Text)
+                    sw_s.Close()
+                    ' Dir returns only the name of an existing file, so the title is set after
+                    ' writing, e.g. Dir("C:\memo\a.txt") gives "a.txt".
+                    Me.Text = default_title + " - " + Dir(save_pass)
+
+                    txtChanged = False
+
+                Else
+
+                    Dim sw_s As New StreamWriter(open_pass, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    sw_s.Write(TextBox1.Text)
+                    sw_s.Close()
+                    Me.Text = default_title + " - " + Dir(open_pass)
+                    txtChanged = False
+
+                End If
+
+            Else
+
+                ' After New, opened stays True, so this branch is reached instead of the
+                ' first-save branch at 174.
+                If saved_file = True Then
+                    MsgBox("新規保存した後の状態です")
+
+                Else
+                    kyokasi_s.FileName = "無題.txt"
+
+
+                    kyokasi_s.Filter = _
+                        "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
+
+                    kyokasi_s.FilterIndex = 1
+
+                    kyokasi_s.Title = "メモを保存"
+
+                    kyokasi_s.RestoreDirectory = True
+
+                    If kyokasi_s.ShowDialog() = DialogResult.OK Then
+
+                        Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+
+                        sw_s.Write(TextBox1.Text)
+                        sw_s.Close()
+
+                        txtChanged = False
+
+                        ' From here on, plain saves of an opened file write to this path.
+                        save_pass = kyokasi_s.FileName
+                        saved_file = True
+                        Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+                    End If
+
+                End If
+
+            End If
+
+        Else
+
+            kyokasi_s.FileName = "無題.txt"
+
+
+            kyokasi_s.Filter = _
+                "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
+
+            kyokasi_s.FilterIndex = 1
+
+            kyokasi_s.Title = "メモの保存"
+
+
+            kyokasi_s.RestoreDirectory = True
+
+            If kyokasi_s.ShowDialog() = DialogResult.OK Then
+
+                Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+
+                sw_s.Write(TextBox1.Text)
+                sw_s.Close()
+                opened = True
+                sinki = False
+                txtChanged = False
+                saved_file = True
+                save_pass = kyokasi_s.FileName
+                Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+            End If
+            Return
+        End If
+
+    End Sub
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+    End Sub
+    'テキストを変更した場合に*を表示する
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+        ' The flag stops a second "*" from being added on later edits.
+        If txtChanged = False Then
+            Me.Text = Me.Text + "*"
+            txtChanged = True
+        End If
+
+    End Sub
+
+    Private Sub TextBox1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TextBox1.DragEnter
+        ' Only file drops get the Copy effect; for anything else the effect stays None and
+        ' DragDrop is not raised.
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            e.Effect = DragDropEffects.Copy
+        End If
+    End Sub
+    'ドロップでファイルを開く
+    Private Sub TextBox1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TextBox1.DragDrop
+        Dim Open_path As String
+        Dim Open_path_o As String
+        If txtChanged = False Then
+
+            ' FileDrop data is a string array, and only the first dropped file is read; any others
+            ' are ignored.
+            Open_path = e.Data.GetData(DataFormats.FileDrop)(0)
+
+            Dim sw As New StreamReader(Open_path, System.Text.Encoding.GetEncoding("Shift-JIS"))
+
+            TextBox1.Text = sw.ReadToEnd()
+
+            sw.Close()
+
+            ' The title is set after the file is read, so Dir finds the file and gives its bare
+            ' name.
+            Me.Text = default_title + " - " + Dir(Open_path)
+
+
+            opened = True
+            txtChanged = False
+            sinki = False
+            Me.Text = default_title + " - " + Dir(Open_path)
+            open_pass = Open_path
+            saved_file = False
+            Me.Text = Me.Text + ""
+
+        Else
+            If MessageBox.Show("内容が変更されています。続行しますか？", _
+                             "確認", MessageBoxButtons.YesNo, _
+                             MessageBoxIcon.Question, _
+                             MessageBoxDefaultButton.Button2) = _
+                             DialogResult.Yes Then
+
+
+                Open_path_o = e.Data.GetData(DataFormats.FileDrop)(0)
+
+
+                Dim sw_o As New StreamReader(Open_path_o, System.Text.Encoding.GetEncoding("Shift-JIS"))
+                TextBox1.Text = sw_o.ReadToEnd()
+                sw_o.Close()
+
+                Me.Text = default_title + " - " + Dir(Open_path_o)
+
+
+                opened = True
+                txtChanged = False
+                sinki = False
+                open_pass = Open_path_o
+                saved_file = False
+            Else
+                Exit Sub
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Always asks for a name and then makes save_pass the target of later plain saves.
+    ''' </summary>
+    Private Sub betumei()
+        Dim kyokasi_s As New SaveFileDialog()
+        kyokasi_s.FileName = "無題.txt"
+
+
+        kyokasi_s.Filter = _
+            "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
+
+        kyokasi_s.FilterIndex = 1
+
+        kyokasi_s.Title = "メモの保存"
+
+
+        kyokasi_s.RestoreDirectory = True
+
+        If kyokasi_s.ShowDialog() = DialogResult.OK Then
+
+            Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+
+            sw_s.Write(TextBox1.Text)
+            sw_s.Close()
+            opened = True
+            sinki = False
+            txtChanged = False
+            saved_file = True
+            save_pass = kyokasi_s.FileName
+            Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+        End If
+
+
+    End Sub
+
+
+    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If txtChanged = True Then
+            ' Yes discards the changes and lets the form close.
+            If MessageBox.Show("保存されていないデータがあります。廃棄しますがよろしいですか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+
+
+            Else
+                ' The close is cancelled even when the save succeeds, so the user has to close
+                ' again.
+                e.Cancel = True
+                file_save()
+            End If
+        End If
+    End Sub
+    'フォントの設定を行う
+    Private Sub font_set()
+        Dim kyokasi_f As New FontDialog
+
+        ' The dialog starts on the current font; only Font is copied back, never Color.
+        kyokasi_f.Font = TextBox1.Font
+        kyokasi_f.Color = TextBox1.ForeColor
+
+        '存在するフォントのみを表示するように指定する
+        kyokasi_f.FontMustExist = True
+        '縦書きフォントを表示しないようにする
+        kyokasi_f.AllowVerticalFonts = False
+
+        'ダイアログを表示する
+        If kyokasi_f.ShowDialog() <> DialogResult.Cancel Then
+            '選択されたフォントをTextBox1に設定する
+            TextBox1.Font = kyokasi_f.Font
+        End If
+        kyokasi_f = Nothing
+    End Sub
+
+    Private Sub about_call()
+        Dim kyokasi_a As New AboutBox1
+        ' Modeless and owned by this form; each click opens another box.
+        kyokasi_a.Show(Me)
+    End Sub
+
+
+
+
+    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        sinki_file()
+    End Sub
+
+    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        file_open()
+    End Sub
+
+
+    Private Sub ToolStripSplitButton1_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripSplitButton1.ButtonClick
+        file_save()
+    End Sub
+
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+        font_set()
+    End Sub
+
+    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+        about_call()
+    End Sub
+
+
+    Private Sub 別名で保存ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 別名で保存ToolStripMenuItem.Click
+        betumei()
+    End Sub
+End Class
