@@ -10,7 +10,8 @@ Public Class Form1
     ''' Only sinki gets True here; open_pass and save_pass start as Nothing, and every field without
     ''' a type is an Object.
     ''' </summary>
-    Public open_pass, save_pass, sinki = True
+    Public open_pass, save_pass
+    Public sinki = True
     Public default_title = "Ma Memo Texter"
     Public txtChanged = False
     Public opened = False
