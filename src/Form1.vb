@@ -93,6 +93,7 @@ Public Class Form1
                 txtChanged = False
 
                 sinki = True
+                opened = False
                 Me.Text = Me.Text + ""
                 Exit Sub
                 '新規作成を選択した場合のルーチン
@@ -103,13 +104,14 @@ Public Class Form1
             '確認対話Yes以外の選択がされた場合のルーチン()
         Else
 
-            Me.Text = default_title + " - " + "無題メモ"
-
             TextBox1.Text = ""
+
+            Me.Text = default_title + " - " + "無題メモ"
 
             txtChanged = False
 
             sinki = True
+            opened = False
             Exit Sub
         End If
         '変更されていない場合のルーチン()
@@ -147,8 +149,6 @@ Public Class Form1
 
             Else
 
-                ' After New, opened stays True, so this branch is reached instead of the
-                ' first-save branch at 174.
                 If saved_file = True Then
                     MsgBox("新規保存した後の状態です")
 
