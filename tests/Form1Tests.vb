@@ -15,7 +15,6 @@ Public Class Form1Tests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        form.txtChanged = False
         form.Dispose()
         Directory.Delete(folder, True)
     End Sub
