@@ -62,13 +62,14 @@ Friend Module Dialogs
         GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {e})
     End Sub
 
-    'テスト用の空のフォルダーに Shift-JIS のファイルを作る
+    'テスト用の空のフォルダーを作る
     Function NewFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "mmt1-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Return folder
     End Function
 
+    'フォルダーに Shift-JIS のファイルを作る
     Function WriteShiftJis(ByVal folder As String, ByVal name As String, ByVal text As String) As String
         Dim file = Path.Combine(folder, name)
         System.IO.File.WriteAllBytes(file, ShiftJis.GetBytes(text))
