@@ -1,7 +1,5 @@
 Imports System.Text
-Imports System.ComponentModel.BackgroundWorker
 Imports System.IO
-Imports System.Drawing.SystemBrushes
 
 Public Class Form1
 
