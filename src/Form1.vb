@@ -25,29 +25,29 @@ Public Class Form1
             MessageBox.Show("ファイルの内容が変更されています。保存しますか？", "質問")
             Exit Sub
         End If
-        Dim kyokasi_o As New OpenFileDialog()
+        Dim open_dialog As New OpenFileDialog()
 
 
-        kyokasi_o.InitialDirectory = ""
+        open_dialog.InitialDirectory = ""
 
 
-        kyokasi_o.Filter = "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
+        open_dialog.Filter = "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
 
 
-        kyokasi_o.FilterIndex = 1
+        open_dialog.FilterIndex = 1
 
 
-        kyokasi_o.Title = "メモを開く"
+        open_dialog.Title = "メモを開く"
 
 
-        kyokasi_o.RestoreDirectory = True
+        open_dialog.RestoreDirectory = True
 
 
-        If kyokasi_o.ShowDialog() = DialogResult.OK Then
+        If open_dialog.ShowDialog() = DialogResult.OK Then
 
             ' Files are read and written in Shift-JIS, so a memo is saved back in the encoding it
             ' was read in.
-            Dim sw As New StreamReader(kyokasi_o.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim sw As New StreamReader(open_dialog.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
             TextBox1.Text = sw.ReadToEnd()
 
@@ -57,7 +57,7 @@ Public Class Form1
             opened = True
 
 
-            Me.Text = default_title + " - " + kyokasi_o.SafeFileName
+            Me.Text = default_title + " - " + open_dialog.SafeFileName
 
             ' Assigning TextBox1.Text raises TextChanged, which sets this flag and appends "*", so
             ' the flag must be cleared after the load, and the title set at 58 drops that "*".
@@ -65,7 +65,7 @@ Public Class Form1
 
             sinki = False
 
-            open_pass = kyokasi_o.FileName
+            open_pass = open_dialog.FileName
             ' Cleared so the next save writes to the opened file, not to an earlier save_pass.
             saved_file = False
             Me.Text = Me.Text + ""
@@ -115,7 +115,7 @@ Public Class Form1
         '変更されていない場合のルーチン()
     End Sub
     Public Sub file_save()
-        Dim kyokasi_s As New SaveFileDialog()
+        Dim save_dialog As New SaveFileDialog()
 
         ' opened False means nothing has a path yet, so the name is asked for; opened True with
         ' sinki False writes back to save_pass if saved_file is True, else to open_pass.
@@ -151,21 +151,21 @@ Public Class Form1
                     MsgBox("新規保存した後の状態です")
 
                 Else
-                    kyokasi_s.FileName = "無題.txt"
+                    save_dialog.FileName = "無題.txt"
 
 
-                    kyokasi_s.Filter = _
+                    save_dialog.Filter = _
                         "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
 
-                    kyokasi_s.FilterIndex = 1
+                    save_dialog.FilterIndex = 1
 
-                    kyokasi_s.Title = "メモを保存"
+                    save_dialog.Title = "メモを保存"
 
-                    kyokasi_s.RestoreDirectory = True
+                    save_dialog.RestoreDirectory = True
 
-                    If kyokasi_s.ShowDialog() = DialogResult.OK Then
+                    If save_dialog.ShowDialog() = DialogResult.OK Then
 
-                        Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                        Dim sw_s As New StreamWriter(save_dialog.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
 
                         sw_s.Write(TextBox1.Text)
                         sw_s.Close()
@@ -173,9 +173,9 @@ Public Class Form1
                         txtChanged = False
 
                         ' From here on, plain saves of an opened file write to this path.
-                        save_pass = kyokasi_s.FileName
+                        save_pass = save_dialog.FileName
                         saved_file = True
-                        Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+                        Me.Text = default_title + " - " + Dir(save_dialog.FileName)
                     End If
 
                 End If
@@ -184,22 +184,22 @@ Public Class Form1
 
         Else
 
-            kyokasi_s.FileName = "無題.txt"
+            save_dialog.FileName = "無題.txt"
 
 
-            kyokasi_s.Filter = _
+            save_dialog.Filter = _
                 "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
 
-            kyokasi_s.FilterIndex = 1
+            save_dialog.FilterIndex = 1
 
-            kyokasi_s.Title = "メモの保存"
+            save_dialog.Title = "メモの保存"
 
 
-            kyokasi_s.RestoreDirectory = True
+            save_dialog.RestoreDirectory = True
 
-            If kyokasi_s.ShowDialog() = DialogResult.OK Then
+            If save_dialog.ShowDialog() = DialogResult.OK Then
 
-                Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                Dim sw_s As New StreamWriter(save_dialog.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
 
                 sw_s.Write(TextBox1.Text)
                 sw_s.Close()
@@ -207,8 +207,8 @@ Public Class Form1
                 sinki = False
                 txtChanged = False
                 saved_file = True
-                save_pass = kyokasi_s.FileName
-                Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+                save_pass = save_dialog.FileName
+                Me.Text = default_title + " - " + Dir(save_dialog.FileName)
             End If
             Return
         End If
@@ -297,23 +297,23 @@ Public Class Form1
     ''' Always asks for a name and then makes save_pass the target of later plain saves.
     ''' </summary>
     Private Sub betumei()
-        Dim kyokasi_s As New SaveFileDialog()
-        kyokasi_s.FileName = "無題.txt"
+        Dim save_dialog As New SaveFileDialog()
+        save_dialog.FileName = "無題.txt"
 
 
-        kyokasi_s.Filter = _
+        save_dialog.Filter = _
             "テキストファイル(*.txt)|*.txt|すべてのファイル(*.*)|*.*"
 
-        kyokasi_s.FilterIndex = 1
+        save_dialog.FilterIndex = 1
 
-        kyokasi_s.Title = "メモの保存"
+        save_dialog.Title = "メモの保存"
 
 
-        kyokasi_s.RestoreDirectory = True
+        save_dialog.RestoreDirectory = True
 
-        If kyokasi_s.ShowDialog() = DialogResult.OK Then
+        If save_dialog.ShowDialog() = DialogResult.OK Then
 
-            Dim sw_s As New StreamWriter(kyokasi_s.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            Dim sw_s As New StreamWriter(save_dialog.FileName, False, System.Text.Encoding.GetEncoding("shift_jis"))
 
             sw_s.Write(TextBox1.Text)
             sw_s.Close()
@@ -321,8 +321,8 @@ Public Class Form1
             sinki = False
             txtChanged = False
             saved_file = True
-            save_pass = kyokasi_s.FileName
-            Me.Text = default_title + " - " + Dir(kyokasi_s.FileName)
+            save_pass = save_dialog.FileName
+            Me.Text = default_title + " - " + Dir(save_dialog.FileName)
         End If
 
 
@@ -345,29 +345,29 @@ Public Class Form1
     End Sub
     'フォントの設定を行う
     Private Sub font_set()
-        Dim kyokasi_f As New FontDialog
+        Dim font_dialog As New FontDialog
 
         ' The dialog starts on the current font; only Font is copied back, never Color.
-        kyokasi_f.Font = TextBox1.Font
-        kyokasi_f.Color = TextBox1.ForeColor
+        font_dialog.Font = TextBox1.Font
+        font_dialog.Color = TextBox1.ForeColor
 
         '存在するフォントのみを表示するように指定する
-        kyokasi_f.FontMustExist = True
+        font_dialog.FontMustExist = True
         '縦書きフォントを表示しないようにする
-        kyokasi_f.AllowVerticalFonts = False
+        font_dialog.AllowVerticalFonts = False
 
         'ダイアログを表示する
-        If kyokasi_f.ShowDialog() <> DialogResult.Cancel Then
+        If font_dialog.ShowDialog() <> DialogResult.Cancel Then
             '選択されたフォントをTextBox1に設定する
-            TextBox1.Font = kyokasi_f.Font
+            TextBox1.Font = font_dialog.Font
         End If
-        kyokasi_f = Nothing
+        font_dialog = Nothing
     End Sub
 
     Private Sub about_call()
-        Dim kyokasi_a As New AboutBox1
+        Dim about_box As New AboutBox1
         ' Modeless and owned by this form; each click opens another box.
-        kyokasi_a.Show(Me)
+        about_box.Show(Me)
     End Sub
 
 
