@@ -47,11 +47,11 @@ Public Class Form1
 
             ' Files are read and written in Shift-JIS, so a memo is saved back in the encoding it
             ' was read in.
-            Dim sw As New StreamReader(open_dialog.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim sr As New StreamReader(open_dialog.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
-            TextBox1.Text = sw.ReadToEnd()
+            TextBox1.Text = sr.ReadToEnd()
 
-            sw.Close()
+            sr.Close()
 
 
             opened = True
@@ -245,11 +245,11 @@ Public Class Form1
             ' are ignored.
             Open_path = e.Data.GetData(DataFormats.FileDrop)(0)
 
-            Dim sw As New StreamReader(Open_path, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim sr As New StreamReader(Open_path, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
-            TextBox1.Text = sw.ReadToEnd()
+            TextBox1.Text = sr.ReadToEnd()
 
-            sw.Close()
+            sr.Close()
 
             ' The title is set after the file is read, so Dir finds the file and gives its bare
             ' name.
@@ -275,9 +275,9 @@ Public Class Form1
                 Open_path_o = e.Data.GetData(DataFormats.FileDrop)(0)
 
 
-                Dim sw_o As New StreamReader(Open_path_o, System.Text.Encoding.GetEncoding("Shift-JIS"))
-                TextBox1.Text = sw_o.ReadToEnd()
-                sw_o.Close()
+                Dim sr_o As New StreamReader(Open_path_o, System.Text.Encoding.GetEncoding("Shift-JIS"))
+                TextBox1.Text = sr_o.ReadToEnd()
+                sr_o.Close()
 
                 Me.Text = default_title + " - " + Dir(Open_path_o)
 
