@@ -5,10 +5,10 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' Only sinki gets True here; open_pass and save_pass start as Nothing, and every field without
+    ''' Only sinki gets True here; opened_path and saved_path start as Nothing, and every field without
     ''' a type is an Object.
     ''' </summary>
-    Public open_pass, save_pass
+    Public opened_path, saved_path
     Public sinki = True
     Public default_title = "Ma Memo Texter"
     Public txtChanged = False
@@ -65,8 +65,8 @@ Public Class Form1
 
             sinki = False
 
-            open_pass = open_dialog.FileName
-            ' Cleared so the next save writes to the opened file, not to an earlier save_pass.
+            opened_path = open_dialog.FileName
+            ' Cleared so the next save writes to the opened file, not to an earlier saved_path.
             saved_file = False
             Me.Text = Me.Text + ""
 
@@ -118,7 +118,7 @@ Public Class Form1
         Dim save_dialog As New SaveFileDialog()
 
         ' opened False means nothing has a path yet, so the name is asked for; opened True with
-        ' sinki False writes back to save_pass if saved_file is True, else to open_pass.
+        ' sinki False writes back to saved_path if saved_file is True, else to opened_path.
         If opened = True Then
 
 
@@ -126,21 +126,21 @@ Public Class Form1
 
 
                 If saved_file = True Then
-                    Dim sw_s As New StreamWriter(save_pass, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    Dim sw_s As New StreamWriter(saved_path, False, System.Text.Encoding.GetEncoding("shift_jis"))
                     sw_s.Write(TextBox1.Text)
                     sw_s.Close()
                     ' Dir returns only the name of an existing file, so the title is set after
                     ' writing, e.g. Dir("C:\memo\a.txt") gives "a.txt".
-                    Me.Text = default_title + " - " + Dir(save_pass)
+                    Me.Text = default_title + " - " + Dir(saved_path)
 
                     txtChanged = False
 
                 Else
 
-                    Dim sw_s As New StreamWriter(open_pass, False, System.Text.Encoding.GetEncoding("shift_jis"))
+                    Dim sw_s As New StreamWriter(opened_path, False, System.Text.Encoding.GetEncoding("shift_jis"))
                     sw_s.Write(TextBox1.Text)
                     sw_s.Close()
-                    Me.Text = default_title + " - " + Dir(open_pass)
+                    Me.Text = default_title + " - " + Dir(opened_path)
                     txtChanged = False
 
                 End If
@@ -173,7 +173,7 @@ Public Class Form1
                         txtChanged = False
 
                         ' From here on, plain saves of an opened file write to this path.
-                        save_pass = save_dialog.FileName
+                        saved_path = save_dialog.FileName
                         saved_file = True
                         Me.Text = default_title + " - " + Dir(save_dialog.FileName)
                     End If
@@ -207,7 +207,7 @@ Public Class Form1
                 sinki = False
                 txtChanged = False
                 saved_file = True
-                save_pass = save_dialog.FileName
+                saved_path = save_dialog.FileName
                 Me.Text = default_title + " - " + Dir(save_dialog.FileName)
             End If
             Return
@@ -260,7 +260,7 @@ Public Class Form1
             txtChanged = False
             sinki = False
             Me.Text = default_title + " - " + Dir(Open_path)
-            open_pass = Open_path
+            opened_path = Open_path
             saved_file = False
             Me.Text = Me.Text + ""
 
@@ -285,7 +285,7 @@ Public Class Form1
                 opened = True
                 txtChanged = False
                 sinki = False
-                open_pass = Open_path_o
+                opened_path = Open_path_o
                 saved_file = False
             Else
                 Exit Sub
@@ -294,7 +294,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Always asks for a name and then makes save_pass the target of later plain saves.
+    ''' Always asks for a name and then makes saved_path the target of later plain saves.
     ''' </summary>
     Private Sub betumei()
         Dim save_dialog As New SaveFileDialog()
@@ -321,7 +321,7 @@ Public Class Form1
             sinki = False
             txtChanged = False
             saved_file = True
-            save_pass = save_dialog.FileName
+            saved_path = save_dialog.FileName
             Me.Text = default_title + " - " + Dir(save_dialog.FileName)
         End If
 
