@@ -60,7 +60,7 @@ Public Class Form1
             Me.Text = default_title + " - " + open_dialog.SafeFileName
 
             ' Assigning TextBox1.Text raises TextChanged, which sets this flag and appends "*", so
-            ' the flag must be cleared after the load, and the title set at 58 drops that "*".
+            ' the flag must be cleared after the load, and the title set above drops that "*".
             txtChanged = False
 
             sinki = False
