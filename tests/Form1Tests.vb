@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Linq
 Imports mmt1
 
-'Form1 の仕事 (../shared/JOBS.md の 1-10) を、プログラムが組み立てるままのフォームで確かめます。
+'Form1 の仕事を、プログラムが組み立てるままのフォームで確かめます。
 Public Class Form1Tests
     Implements IDisposable
 
