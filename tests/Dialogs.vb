@@ -46,7 +46,7 @@ Friend Module Dialogs
     Function Choose(ByVal path As String) As Action(Of Form)
         Return Sub(dialog)
                    dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                   CType(dialog.AcceptButton, Button).PerformClick()
+                   dialog.AcceptButton.PerformClick()
                End Sub
     End Function
 
